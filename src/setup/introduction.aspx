@@ -1,4 +1,4 @@
-<%@ Page Language="VB" AutoEventWireup="false" CodeFile="introduction.aspx.vb" Inherits="setup_introduction" ViewStateEncryptionMode="Always" %>
+<%@ Page Language="VB" AutoEventWireup="false" CodeBehind="introduction.aspx.vb" Inherits="setup_introduction" ViewStateEncryptionMode="Always" %>
 
 <!DOCTYPE html>
 
