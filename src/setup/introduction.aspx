@@ -32,6 +32,19 @@
         <% End If %>
     }
 
+    function showHideInstance() {
+        var passiveNode = $('#<%=PasswordstateInstance.ClientID() %> input:checked').val() != 'Primary Instance';
+        $('#<%=PrimaryLabel.ClientID() %>, #<%=PrimaryTable.ClientID() %>').toggle(!passiveNode);
+        $('#<%=HAlabel.ClientID() %>, #<%=HATable.ClientID() %>').toggle(passiveNode);
+    }
+
+    function DisableBeginUpgradeButton1() {
+        var beginButton = $('#<%=BeginButton1.ClientID() %>');
+        if (beginButton.attr('disabled')) return;
+        beginButton.attr('disabled', 'disabled');
+        __doPostBack('<%=BeginButton1.UniqueID() %>', '');
+    }
+
 </script>
 </telerik:RadCodeBlock>
 </head>
