@@ -57,16 +57,15 @@ Partial Class setup_introduction
     Sub TestFilePermissions()
 
         Try
-            Dim f2Path As String = Server.MapPath("/web.config")
-            Dim sr As IO.StreamReader = IO.File.OpenText(f2Path)
+            Dim filePath As String = Server.MapPath("/web.config")
+            Dim reader As IO.StreamReader = IO.File.OpenText(filePath)
 
-            Dim s1 As String = sr.ReadToEnd
-            Dim s2 As String = s1
+            Dim contents As String = reader.ReadToEnd
 
-            sr.Close()
-            sr.Dispose()
+            reader.Close()
+            reader.Dispose()
 
-            WriteTextFile("/web.config", s2)
+            WriteTextFile("/web.config", contents)
 
         Catch ex As Exception
             Response.Redirect("/error/ntfspermissions.aspx", True)
@@ -87,12 +86,12 @@ Partial Class setup_introduction
     Sub WriteTextFile(ByVal strFileNameAndPath As String, ByVal strContents As String)
 
         Try
-            Dim f2Path As String = Server.MapPath(strFileNameAndPath)
-            Dim f2 As IO.StreamWriter = IO.File.CreateText(f2Path)
+            Dim filePath As String = Server.MapPath(strFileNameAndPath)
+            Dim writer As IO.StreamWriter = IO.File.CreateText(filePath)
 
-            f2.Write(strContents)
-            f2.Flush()
-            f2.Close()
+            writer.Write(strContents)
+            writer.Flush()
+            writer.Close()
 
         Catch ex As Exception
             Response.Redirect("/error/ntfspermissions.aspx")
